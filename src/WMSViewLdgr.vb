@@ -48,7 +48,7 @@ Public Class WMSViewLdgr
         aFilename += ".dll"
         ' Without the component file under sComponentPath, the title shows no release number.
         If System.IO.File.Exists(sComponentPath & "\" & aFilename) Then
-            Dim FileVersionInfo = FileVersionInfo.GetVersionInfo(sComponentPath & "\" & aFilename)
+            Dim FileVersionInfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(sComponentPath & "\" & aFilename)
             sfilename = FileVersionInfo.FileVersion.ToString
         End If
         Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") Rel. " & sfilename
@@ -377,10 +377,10 @@ Public Class WMSViewLdgr
             .Columns("holdqty").Width = 65
             .Columns("holdqty").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("holdqty").HeaderText = "Hold-Qty"
-            .Columns("ReleaseQty").Width = 65
-            .Columns("ReleaseQty").HeaderText = "Release-Qty"
-            .Columns("BalanceHoldQty").Width = 65
-            .Columns("BalanceHoldQty").HeaderText = "Balance-Hold-Qty"
+            .Columns("releaseqty").Width = 65
+            .Columns("releaseqty").HeaderText = "Release-Qty"
+            .Columns("balanceholdqty").Width = 65
+            .Columns("balanceholdqty").HeaderText = "Balance-Hold-Qty"
         End With
         ' topen is always 0 here, so the closing figure is total In minus total Out, which equals
         ' the last Bal-Qty when there are rows.
