@@ -48,7 +48,7 @@ Public Module MainModule
             sYearTag = .Item("sYearTag")
             sReportLimitDays = CInt(.Item("sReportLimitDays"))
         End With
-        sStartupPath = Path.GetDirectoryName(GetType(MainModule).Assembly.Location)
+        sStartupPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
         sComponentPath = sStartupPath
         Directory.CreateDirectory(sStartupPath & "\parameters")
         mdateto = Today

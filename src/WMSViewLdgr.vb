@@ -580,7 +580,16 @@ bye:
     End Sub
 
     Private Sub CompanyProfileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CompanyProfileToolStripMenuItem.Click
-
+        ' Like Print, the export needs a previous Show that returned rows. Spreadsheet programs open
+        ' the HTML report saved under an .xls name.
+        If DataGridView1.Rows.Count <= 0 Then
+            MsgBox("Data not exist for selected criteria")
+            Exit Sub
+        End If
+        Dim dlgSave As New SaveFileDialog With {.Filter = "Excel files (*.xls)|*.xls", .DefaultExt = "xls"}
+        If dlgSave.ShowDialog() = DialogResult.OK Then
+            File.WriteAllText(dlgSave.FileName, ConvertToHtmlFile())
+        End If
     End Sub
 
     Private Sub ExitToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles ExitToolStripMenuItem2.Click
