@@ -80,6 +80,7 @@ Public Module MainModule
         Return dt
     End Function
 
+    ''' <summary>Runs a query as getdata does.</summary>
     Public Function getdataseq(ByVal sCompType As String, ByVal sCompStr As String, ByVal sQuery As String, ByVal ParamArray aValues() As Object) As DataTable
         Return getdata(sCompType, sCompStr, sQuery, aValues)
     End Function
