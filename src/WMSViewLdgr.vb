@@ -290,8 +290,8 @@ Public Class WMSViewLdgr
         ' ReleaseQty on an issue row is the sum of releaseqty over uncancelled WMSREL transactions
         ' of the same branch and item whose voucher refers back to this voucher number. With no
         ' such rows the sum is NULL, and the outer isnull turns it into 0.
-        mQuery += "(select sum(isnull(z.releaseqty,0)) ReleaseQty from (wmstran z "
-        mQuery += "left join glmast y on y.brancode=z.brancode and y.vochtype=z.vochtype and y.vochno=z.vochno) "
+        mQuery += "(select sum(isnull(z.releaseqty,0)) ReleaseQty from (wmstran" & sYearTag & " z "
+        mQuery += "left join glmast" & sYearTag & " y on y.brancode=z.brancode and y.vochtype=z.vochtype and y.vochno=z.vochno) "
         mQuery += "where (z.iscancel is null or z.iscancel<=0) and z.brancode=a.brancode "
         mQuery += "and z.vochtype='WMSREL' and z.itemcode=a.itemcode and y.refvochno=a.vochno) "
         mQuery += "from ((((wmstran" & sYearTag & " a "
@@ -732,6 +732,8 @@ bye:
         loStr.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         loStr.Append("</td>")
         loStr.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
+        loStr.Append("</td>")
+        loStr.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         loStr.Append(topen.Text)
         loStr.Append("</td>")
         loStr.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
@@ -742,6 +744,10 @@ bye:
         loStr.Append("</td>")
         loStr.Append("<td align='right' valign='top' style='border: solid 1px black;'>")
         loStr.Append(tclose.Text)
+        loStr.Append("</td>")
+        loStr.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
+        loStr.Append("</td>")
+        loStr.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         loStr.Append("</td>")
         loStr.Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
         loStr.Append("</td>")

@@ -116,6 +116,10 @@ Public Class LedgerTests
         Assert.Equal({"0", "3", "0"}, Column(frm, "releaseqty"))
         Assert.Equal({"0", "5", "0"}, Column(frm, "balanceholdqty"))
         Assert.Equal({"15", "4", "11"}, {frm.ttrdr.Text, frm.ttrcr.Text, frm.tclose.Text})
+        ' A past year's tables carry that year's releases.
+        sYearTag = "2025"
+        frm.cmdShowReport.PerformClick()
+        Assert.Equal({"0", "2", "0"}, Column(frm, "releaseqty"))
         Assert.Equal(Today, CDate(File.ReadAllText(sStartupPath & "\parameters\dateto.txt")))
         frm.Close()
     End Sub
@@ -296,9 +300,12 @@ Public Class LedgerTests
         Dim sReport As String = File.ReadAllText(sFile)
         Assert.Contains("<h3>Item : A100 - Bolts</center></h3>", sReport)
         Assert.Contains(">SO-1</td>", sReport)
-        Assert.Contains("Total : </td>", sReport)
-        Assert.Contains(">15</td>", sReport)
-        Assert.Contains(">11</td>", sReport)
+        Dim Cells = Function(sRow As String) Text.RegularExpressions.Regex.Matches(sRow, "<td[^>]*>(.*?)</td>").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value).ToList
+        Dim sRows = sReport.Split({"<tr "}, StringSplitOptions.None)
+        Dim heads = Cells(sRows(1)), totals = Cells(sRows.Last)
+        Assert.Equal("Total : ", totals(0))
+        Assert.Equal(heads.Count, totals.Count)
+        Assert.Equal({"15", "4", "11"}, {"In-Qty", "Out-Qty", "Bal-Qty"}.Select(Function(h) totals(heads.IndexOf(h))))
         frm.Close()
     End Sub
 

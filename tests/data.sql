@@ -20,3 +20,8 @@ insert into wmstran values
     (2, 3, 1, 'REC', 'R8', current_date - 3, 'C300', 7, 0, 0, 1, 1, 0);
 insert into ictran select brancode, itemcode, stcktran, iscancel from wmstran where itemcode <> 'A100';
 insert into ictran values (1, 'A100', 1, 0);
+drop table if exists wmstran2025, icitems2025, icloca2025, glmast2025, glaccts2025;
+create table wmstran2025 as select * from wmstran; create table icitems2025 as select * from icitems;
+create table icloca2025 as select * from icloca; create table glmast2025 as select * from glmast;
+create table glaccts2025 as select * from glaccts;
+update wmstran2025 set releaseqty = 2 where vochtype = 'WMSREL';
