@@ -134,7 +134,7 @@ Public Module MainModule
     ''' Opens the stock lines of the voucher that a ledger row came from, with the voucher's date,
     ''' ref no and account. Nothing opens when no voucher matches.
     ''' </summary>
-    Public Sub ShowSourceDoc(ByVal EntryNo As Decimal, ByVal vVochtype As String, ByVal vVochno As String)
+    Public Sub ShowSourceDoc(ByVal vBrancode As Decimal, ByVal vVochtype As String, ByVal vVochno As String)
         Dim sQuery As String = "select a.itemcode,b.itemdesc,c.locadesc,a.qty,a.holdqty,a.releaseqty,d.vochdate,d.refno,e.acctdesc "
         sQuery += "from ((((wmstran" & sYearTag & " a "
         sQuery += "left join icitems" & sYearTag & " b on b.itemcode=a.itemcode) "
@@ -142,7 +142,7 @@ Public Module MainModule
         sQuery += "left join glmast" & sYearTag & " d on d.brancode=a.brancode and d.vochtype=a.vochtype and d.vochno=a.vochno) "
         sQuery += "left join glaccts" & sYearTag & " e on e.brancode=d.brancode and e.acctcode=d.corrcode) "
         sQuery += "where (a.iscancel is null or a.iscancel<=0) and a.brancode=? and a.vochtype=? and a.vochno=? order by a.itemcode"
-        Dim dt As DataTable = getdata(dsnCompType, dsnCompStr, sQuery, CInt(EntryNo), vVochtype, vVochno)
+        Dim dt As DataTable = getdata(dsnCompType, dsnCompStr, sQuery, CInt(vBrancode), vVochtype, vVochno)
         If dt.Rows.Count < 1 Then Exit Sub
         Dim frm As New Form With {.Text = vVochtype & " " & vVochno, .Size = New Size(900, 400), .StartPosition = FormStartPosition.CenterParent}
         Dim grd As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False, .DataSource = dt}

@@ -42,7 +42,7 @@ Public Class WMSViewLdgr
         End Select
     End Function
 
-    Private Sub GLGenldgr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub WMSViewLdgr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim sfilename As String = ""
         Dim aFilename As String = Me.GetType.Assembly.GetName.Name
         aFilename += ".dll"
@@ -522,22 +522,22 @@ Public Class WMSViewLdgr
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         Dim vVochtype As String = ""
         Dim vVochno As String
-        Dim EntryNo As Decimal
+        Dim vBrancode As Decimal
 
         vVochno = ""
-        EntryNo = 0
+        vBrancode = 0
 
         ' Errors are ignored, so a double-click on the header row, index -1, leaves the defaults
         ' and passes them on.
         On Error Resume Next
         With DataGridView1
-            EntryNo = Val(.Rows(e.RowIndex).Cells("brancode").Value)
+            vBrancode = Val(.Rows(e.RowIndex).Cells("brancode").Value)
             vVochtype = .Rows(e.RowIndex).Cells("vochtype").Value
             vVochno = .Rows(e.RowIndex).Cells("vochno").Value
         End With
         On Error GoTo 0
 
-        ShowSourceDoc(EntryNo, vVochtype, vVochno)
+        ShowSourceDoc(vBrancode, vVochtype, vVochno)
     End Sub
 
     Private Sub cmdPrnt_Click(sender As System.Object, e As System.EventArgs) Handles cmdPrnt.Click
@@ -571,7 +571,7 @@ bye:
         Me.Close()
     End Sub
 
-    Private Sub GenLedgr_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
+    Private Sub WMSViewLdgr_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
         Cursor = Cursors.Default
     End Sub
 
@@ -579,7 +579,7 @@ bye:
 
     End Sub
 
-    Private Sub CompanyProfileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CompanyProfileToolStripMenuItem.Click
+    Private Sub ExportToExcelToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ExportToExcelToolStripMenuItem.Click
         ' Like Print, the export needs a previous Show that returned rows. Spreadsheet programs open
         ' the HTML report saved under an .xls name.
         If DataGridView1.Rows.Count <= 0 Then

@@ -287,7 +287,7 @@ Public Class LedgerTests
     Public Sub Export_SavesTheReportUnderTheNameGiven()
         Dim frm = NewLedger()
         frm.Show()
-        Assert.Equal("Data not exist for selected criteria", MessageOf(Sub() frm.CompanyProfileToolStripMenuItem.PerformClick()))
+        Assert.Equal("Data not exist for selected criteria", MessageOf(Sub() frm.ExportToExcelToolStripMenuItem.PerformClick()))
         frm.itemcdfm.Text = "A100"
         frm.cmdShowReport.PerformClick()
         Dim sFile As String = Path.Combine(Path.GetTempPath, "ledger-test.xls")
@@ -296,7 +296,7 @@ Public Class LedgerTests
                          f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
                      End Sub)
-        frm.CompanyProfileToolStripMenuItem.PerformClick()
+        frm.ExportToExcelToolStripMenuItem.PerformClick()
         Dim sReport As String = File.ReadAllText(sFile)
         Assert.Contains("<h3>Item : A100 - Bolts</center></h3>", sReport)
         Assert.Contains(">SO-1</td>", sReport)
