@@ -24,7 +24,7 @@ Public Class WMSViewLdgr
         ' other controls it keeps its normal meaning.
         Select Case CInt(Msg.WParam)
             Case Keys.Return
-                Select Case Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType.Name.ToUpper
                     Case "TextBox".ToUpper
                         SendKeys.Send("{tab}")
                         Return True
@@ -92,9 +92,9 @@ Public Class WMSViewLdgr
         Next
         ' With one branch the list is hidden, but the row matching sBranCode is still checked, so
         ' Show still gets a non-empty branch list.
-        BranchList.Visible = CBool(snoofbranches > 1)
-        BranAll.Visible = CBool(snoofbranches > 1)
-        BranDefault.Visible = CBool(snoofbranches > 1)
+        BranchList.Visible = snoofbranches > 1
+        BranAll.Visible = snoofbranches > 1
+        BranDefault.Visible = snoofbranches > 1
 
         Dim dtLoca As DataTable = getdataseq(dsnCompType, dsnCompStr, "select * from icloca where isnull(iscancel,0)<=0 order by locadesc")
         LocaList.Enabled = True
@@ -318,7 +318,6 @@ Public Class WMSViewLdgr
         ' This order is the order the running balance follows, so changing it changes every
         ' Bal-Qty value. refno and remarks only break ties after the voucher number.
         mQuery += "order by dt.vochdate,dt.brancode,dt.vochtype,dt.vochno,dt.refno,dt.remarks "
-        dtTable = New DataTable("RptTable")
         dtTable = getdata(dsnCompType, dsnCompStr, mQuery)
 
         Dim upstock As Double
@@ -634,7 +633,6 @@ bye:
     ''' columns and in the grid's column order.
     ''' </summary>
     Private Function ConvertToHtmlFile() As String
-        Dim xchk As String = ""
         Dim loStr As New StringBuilder
         Dim i As Integer
         Dim j As Integer
@@ -657,9 +655,6 @@ bye:
         loStr.Append("<br />")
         loStr.Append("<center><h3>Item : " & itemcdfm.Text & " - " & itemcdfm_desc.Text & "</center></h3>")
         loStr.Append("<br />")
-
-        Dim NotIncludedCols As String = ""
-        NotIncludedCols = "ROWID,BRANCODE,LOCACODE,VOCHTYPE,VOCHNO,VOCHDATE,LOCACODE,DRQTY,CRQTY,BALQTY,HOLDQTY"
 
         Dim NumericCols As String = ""
         NumericCols = "ROWID,TRANNO,DRQTY,CRQTY,BALQTY,HOLDQTY"
